@@ -14,8 +14,9 @@ Public Class frmViewer
         ClearResultsGrid()
     End Sub
     Private Sub tsbSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSave.Click
-        'Save the results by triggering the main form's save button
-        frmMain.cmdSave.PerformClick()
+        'Save the results through the main form's save button handler: a modal dialog disables the
+        'main form under Mono, and PerformClick does nothing on a disabled form
+        frmMain.cmdSave_Click(sender, e)
     End Sub
     Private Sub tsbDeleteAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteAll.Click
         ' AndAlso skips the prompt when the grid is empty.
@@ -26,7 +27,7 @@ Public Class frmViewer
                 'Clear all the data from the datagrid
                 ClearResultsGrid()
                 'Now clear the results on the main form also
-                frmMain.cmdClear.PerformClick()
+                frmMain.cmdClear_Click(sender, e)
             Catch ex As Exception
                 frmMain.ReportAppError(ex, "DeleteAll", Nothing)
             End Try
@@ -39,13 +40,18 @@ Public Class frmViewer
             MessageBox.Show("Delete this row?", "Delete Row", _
             MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Try
-                Me.dgvResults.Rows.Remove(Me.dgvResults.CurrentRow)
+                ' Mono's Rows.Remove leaves the bound table alone, so the row is deleted from the table.
+                CType(Me.dgvResults.CurrentRow.DataBoundItem, DataRowView).Delete()
             Catch ex As Exception
                 frmMain.ReportAppError(ex, "Delete", Nothing)
             End Try
         End If
     End Sub
     Private Sub dgvResults_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvResults.RowsAdded
+        UpdateRecordCount()
+    End Sub
+    Private Sub dgvResults_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvResults.DataBindingComplete
+        ' Mono binds the rows without raising RowsAdded.
         UpdateRecordCount()
     End Sub
     Private Sub dgvResults_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvResults.RowsRemoved
