@@ -145,9 +145,9 @@ Public Class FileSearch
 
             Me.LoopDirectories(folderPath)
         Catch ex As Exception
-            ' Only an error whose message contains this text is reported as an unreachable host.
-            ' Every other error goes back to the caller.
-            If ex.Message.Contains("network path was not found") Then
+            ' An unreachable host (error 53) or a missing admin share (error 67) is told by its
+            ' error code, in any system language. Every other error goes back to the caller.
+            If ex.HResult = &H80070035 OrElse ex.HResult = &H80070043 Then
                 RaiseEvent NetworkPathNotFound(hostName, folderPath)
             Else
                 Throw
@@ -195,6 +195,8 @@ Public Class FileSearch
                     End If
                     RaiseEvent PathChanged(diSub.FullName)
                 Catch PathEx As PathTooLongException
+                    RaiseEvent PathTooLong(_currentHostName, folderPath.Replace("\\" & _currentHostName & "\", "") & diSub.Name)
+                    Continue For
                 End Try
 
                 Me.LoopFiles(diSub)
