@@ -39,7 +39,7 @@ Public Class FileSearch
 
     Public Sub Search(ByVal HostNames() As String, ByVal FolderPaths() As String, ByVal FileNames() As String, Optional ByVal FolderExcludes() As String = Nothing, Optional ByVal FileExcludes() As String = Nothing)
 
-        Dim hosName As String
+        Dim hostName As String
         Dim folderPath As String
 
         ' Each public overload resets cancellation and replaces the patterns shared by the private
@@ -55,12 +55,12 @@ Public Class FileSearch
 
         RaiseEvent SearchStarted()
         Try
-            For Each hosName In HostNames
+            For Each hostName In HostNames
                 ' Exit Sub inside the Try still raises SearchEnded through the Finally block.
                 If _cancel Then Exit Sub
                 For Each folderPath In FolderPaths
                     If _cancel Then Exit For
-                    Search(hosName, folderPath)
+                    Search(hostName, folderPath)
                 Next
             Next
         Finally
