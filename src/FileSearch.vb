@@ -167,7 +167,6 @@ Public Class FileSearch
         loopCount += 1
         
         Dim DI As DirectoryInfo
-        Dim dtb As DataRow
         Dim diSub As DirectoryInfo
 
         Try
@@ -216,7 +215,6 @@ Public Class FileSearch
         Catch ex As Exception
             Throw
         Finally
-            dtb = Nothing
             diSub = Nothing
         End Try
         ' Pumping messages between folders lets a CancelSearch call made from an event handler set
