@@ -172,11 +172,9 @@ Public Class FileSearch
         Try
 
             DI = New DirectoryInfo(folderPath)
+            ' Reading LastAccessTime loads the folder's attributes, and an error in loading them is
+            ' thrown here.
             Dim lat = DI.LastAccessTime
-            If lat.Day > 0 Then
-
-            End If
-            
 
             ' Root files are listed only on the first call. Deeper folders have their files listed
             ' by the parent loop below before it recurses, so each folder is scanned once.
